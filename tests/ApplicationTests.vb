@@ -1,0 +1,20 @@
+Imports System.IO
+Imports System.Windows
+Imports Xunit
+
+Public Class ApplicationTests
+
+    Private Shared Function Start(errors As TextWriter) As String
+        Dim output As New StringWriter()
+        Console.SetOut(output)
+        Console.SetError(errors)
+        Plugin.Main()
+        Return output.ToString()
+    End Function
+
+    <Fact>
+    Public Sub StartShowsTheSamplePage()
+        Assert.Equal("<h1> SiteExemplo.example </h1 <p> <strong>Quase tudo para Visual Basic </strong> </p>" & vbLf, Start(New StringWriter()))
+    End Sub
+
+End Class
