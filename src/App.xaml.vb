@@ -39,9 +39,9 @@ Partial Public Class App
         ' Reporting failures are swallowed.
         Try
             Dim errorMsg As String = e.ExceptionObject.Message + e.ExceptionObject.StackTrace
-            ' Double quotes and CRLF breaks would end the script string literal below, so they are
+            ' Double quotes and CRLF or LF breaks would end the script string literal below, so they are
             ' rewritten.
-            errorMsg = errorMsg.Replace(""""c, "'"c).Replace(vbCrLf, "\n")
+            errorMsg = errorMsg.Replace(""""c, "'"c).Replace(vbCrLf, "\n").Replace(vbLf, "\n")
 
             ' The thrown script Error hands the message to the browser's error reporting.
             System.Windows.Browser.HtmlPage.Window.Eval("throw new Error(""Unhandled Error in Silverlight Application " + errorMsg + """);")
