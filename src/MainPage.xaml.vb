@@ -6,7 +6,7 @@ Partial Public Class MainPage
     Public Sub New()
         InitializeComponent()
         ' Must follow InitializeComponent, which creates webBrowser from the XAML.
-        webBrowser.NavigateToString("<h1> SiteExemplo.example </h1 <p> <strong>Quase tudo para Visual Basic </strong> </p>")
+        webBrowser.NavigateToString("<h1> SiteExemplo.example </h1> <p> <strong>Quase tudo para Visual Basic </strong> </p>")
     End Sub
 
 End Class

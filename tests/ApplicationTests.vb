@@ -14,7 +14,7 @@ Public Class ApplicationTests
 
     <Fact>
     Public Sub StartShowsTheSamplePage()
-        Assert.Equal("<h1> SiteExemplo.example </h1 <p> <strong>Quase tudo para Visual Basic </strong> </p>" & vbLf, Start(New StringWriter()))
+        Assert.Equal("<h1> SiteExemplo.example </h1> <p> <strong>Quase tudo para Visual Basic </strong> </p>" & vbLf, Start(New StringWriter()))
     End Sub
 
     <Fact>
